@@ -6,7 +6,6 @@ Partial Public Class mainForm
     Inherits System.Windows.Forms.Form
 
     'von Update:
-    Private Const MIN_HEIGHT As Int32 = 41
 
     ' Deklaration des Array:
 
@@ -636,7 +635,7 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub btnP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnP.Click
         Try
             If cboSpieler.SelectedIndex > 0 Then
                 Dim popup As New frmPic
@@ -647,12 +646,12 @@ Partial Public Class mainForm
         End Try
     End Sub
 
-    Private Sub txtComment_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtComment_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtComment.Validating
         txtComment.Text = CheckStr(txtComment.Text)
         btnM.Visible = True
     End Sub
 
-    Private Sub btnT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnT.Click
         Try
             ' Column 0 of the current row is taken as the player name; an empty cell opens
             ' nothing.
@@ -667,7 +666,7 @@ Partial Public Class mainForm
         End Try
     End Sub
 
-    Private Sub btnInsertLdB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnInsertLdB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsertLdB.Click
         btn4.PerformClick()
     End Sub
 

@@ -5,7 +5,7 @@ Partial Public Class mainForm
 
 #Region "Einfügen"
 
-    Private Sub chkFieldNames_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkFieldNames_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkFieldNames.CheckedChanged
         If chkFieldNames.Checked = False Then
             DataGridTextBoxColumn1.Width = 135
             DataGridTextBoxColumn2.Width = 57
@@ -31,7 +31,7 @@ Partial Public Class mainForm
 
 #Region "Clanwar"
 
-    Private Sub btnClanWar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClanWar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClanWar.Click
 
         '### Variablendefinitionen
         Dim intPos As Integer
@@ -100,13 +100,13 @@ Partial Public Class mainForm
 
     End Sub
 
-    Private Sub chkClanWar_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkClanWar_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkClanWar.CheckedChanged
         txtClanWar.Visible = Me.chkClanWar.Checked
     End Sub
 
 #End Region
 
-    Private Sub cboLPE_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboLPE_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLPE.SelectedIndexChanged
         ' The flags keep recalculation from running before the inputs are set up.
         If blnInitializing = True Then Exit Sub
         If blnReady = True Then
@@ -114,7 +114,7 @@ Partial Public Class mainForm
         End If
     End Sub
 
-    Private Sub cboNPCGruppe_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboNPCGruppe_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNPCGruppe.SelectedIndexChanged
         If blnInitializing = True Then Exit Sub
         If blnReady = True Then
             Me.CalculateFight()
@@ -125,7 +125,7 @@ Partial Public Class mainForm
 
 #Region "Für Gruppenrechner"
 
-    Private Sub txtStufeA_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtStufeA_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtStufeA.Validating
 
         With txtStufeA
             If .Text <> CheckNO(.Text) Then
@@ -144,7 +144,7 @@ Partial Public Class mainForm
         Me.btnG.PerformClick()
     End Sub
 
-    Private Sub txtStufeB_Validated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtStufeB_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtStufeB.Validated
 
         With txtStufeB
             If .Text <> CheckNO(.Text) Then
@@ -218,7 +218,7 @@ Partial Public Class mainForm
 
     End Function
 
-    Private Sub btnG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnG_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnG.Click
 
         '### Variablendefinitionen
         Dim i As Long
@@ -339,21 +339,21 @@ Partial Public Class mainForm
 
     End Sub
 
-    Private Sub cboChara_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboChara_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboChara.SelectedIndexChanged
         If blnInitializing = True Then Exit Sub
         If blnReady = True Then
             Me.btnG.PerformClick()
         End If
     End Sub
 
-    Private Sub cboLT_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboLT_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboLT.SelectedIndexChanged
         If blnInitializing = True Then Exit Sub
         If blnReady = True Then
             Me.btnG.PerformClick()
         End If
     End Sub
 
-    Private Sub cbBonus_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cbBonus_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbBonus.CheckedChanged
         If blnInitializing = True Then Exit Sub
         If blnReady = True Then
             Me.btnG.PerformClick()
@@ -364,7 +364,7 @@ Partial Public Class mainForm
 
 #Region "Für 10-Angriff"
 
-    Private Sub chk10Angriff_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chk10Angriff_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk10Angriff.CheckedChanged
         If blnInitializing = True Then Exit Sub
         If blnReady = True Then
             Me.btnErmitteln.PerformClick()
@@ -375,7 +375,7 @@ Partial Public Class mainForm
     ''' The share is applied to the value now in txtNPCLP, so repeated presses compound. Example:
     ''' 80% twice turns 1000 into 800 and then 640. CInt throws on non-numeric text.
     ''' </summary>
-    Private Sub btnNpcLp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNpcLp2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNpcLp2.Click
         '### LP auf 80% senken
         '### Variablendefinitionen
         Dim intLP As Integer
@@ -388,7 +388,7 @@ Partial Public Class mainForm
         Me.CalculateFight()
     End Sub
 
-    Private Sub btnNpcLp1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNpcLp1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNpcLp1.Click
         '### LP auf 90% senken
         '### Variablendefinitionen
         Dim intLP As Integer
@@ -401,7 +401,7 @@ Partial Public Class mainForm
         Me.CalculateFight()
     End Sub
 
-    Private Sub btnNpcLp5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNpcLp5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNpcLp5.Click
         '### LP auf 50% senken
         '### Variablendefinitionen
         Dim intLP As Integer
@@ -414,7 +414,7 @@ Partial Public Class mainForm
         Me.CalculateFight()
     End Sub
 
-    Private Sub btnNpcLp6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNpcLp6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNpcLp6.Click
         '### LP auf 40% senken
         '### Variablendefinitionen
         Dim intLP As Integer

@@ -145,6 +145,7 @@ Partial Public Class mainForm
 #End Region
 
     'nur eine Instanz möglich
+    Private Shared F As Boolean
     <STAThread()>
     Public Shared Sub Main()
         ' Application.Run blocks until the form is closed, so F is set only after the form's
