@@ -28,7 +28,7 @@ Public Class frmPic
     Private Sub LoadPic()
         Dim wc As System.Net.WebClient = New System.Net.WebClient
         Dim ToUrl As String = "http://xpbilder.example/xp/"
-        Dim Pfad As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location()) & "\"
+        Dim Pfad As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location()) & System.IO.Path.DirectorySeparatorChar
         Dim strWeltZahl As String
 
         ' For example, "Welt 12" becomes "12".

@@ -282,7 +282,7 @@ Partial Public Class mainForm
                       "in der Datenbank auf A=" & txtNPCOffence.Text & "  LP=" & txtNPCLP.Text & " verändern?", _
                       MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Veränderte Werte speichern?") <> MsgBoxResult.Yes Then Return
         End If
-        For x1 = 0 To (UBound(arrNPC) - 1) Step 1
+        For x1 = 0 To UBound(arrNPC) Step 1
             x2 = x1
             If arrNPC(x2).strName = strCurrentNPC Then
                 arrNPC(x2).lngLP = txtNPCLP.Text
