@@ -9,12 +9,22 @@ Imports System.Reflection
 Friend Module App
     Friend ReadOnly Folder As String = Path.GetDirectoryName(GetType(mainForm).Assembly.Location)
 
-    ''' <summary>Puts the shipped files back, drops what earlier tests saved, shows a new form.</summary>
-    Friend Function Start() As mainForm
+    ''' <summary>
+    ''' Puts the shipped files back, drops what earlier tests saved, writes the given files (name,
+    ''' text, name, text …; Nothing deletes) and shows a new form.
+    ''' </summary>
+    Friend Function Start(ByVal ParamArray files As String()) As mainForm
+        ' A read that failed leaves its reader open until collected, and Mono refuses to overwrite the file.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         For Each shipped As String In Directory.GetFiles(Path.Combine(Folder, "shipped"))
             File.Copy(shipped, Path.Combine(Folder, Path.GetFileName(shipped)), True)
         Next
         File.Delete(Path.Combine(Folder, "spieler.txt"))
+        For i As Integer = 0 To files.Length - 1 Step 2
+            File.Delete(Path.Combine(Folder, files(i)))
+            If files(i + 1) IsNot Nothing Then File.WriteAllText(Path.Combine(Folder, files(i)), files(i + 1))
+        Next
         Return Restart()
     End Function
 
@@ -96,7 +106,9 @@ Friend Class Dialogs
         For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Answered.Add(f)).ToList()
             Dim message As FieldInfo = box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
             Shown.Add(box.Text & ": " & If(message Is Nothing, "", CStr(message.GetValue(box))))
-            If Input IsNot Nothing Then box.Controls.OfType(Of TextBox)().First().Text = Input
+            For Each field As TextBox In box.Controls.OfType(Of TextBox)()
+                field.Text = Input
+            Next
             box.Controls.OfType(Of Button)().First(Function(b) b.Text = Answer).PerformClick()
         Next
     End Sub
