@@ -40,7 +40,7 @@ Partial Public Class mainForm
         Dim strUser As String
         Dim strResult As String
         '### Suchenliste bereinigen und abschließendes "Return" hinzufügen
-        strTemp = txtClanWar.Text & vbNewLine
+        strTemp = String.Join(vbCrLf, txtClanWar.Lines) & vbNewLine
         ' The text box adds nothing beyond the appended vbNewLine (two characters), so the list is
         ' empty.
         If Len(strTemp) <= 2 Then

@@ -281,7 +281,7 @@ Public Class JobTests
         Dim form As mainForm = Start()
         Clip(Observation)
         form.btn4.PerformClick()
-        form.txtClanWar.Text = "Bert" & vbCrLf & "Zora" & vbCrLf & "Cleo"
+        form.txtClanWar.Text = "Bert" & vbLf & "Zora" & vbLf & "Cleo"
         Using boxes As New Dialogs("OK")
             form.btnClanWar.PerformClick()
             Assert.Equal({"In die Zwischenablage kopiert:: Bert  XP: 1200 (71/102) *** Cleo  XP: 50 (99/99) *** "}, boxes.Shown)
