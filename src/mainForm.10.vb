@@ -8,7 +8,7 @@ Partial Public Class mainForm
 
     Private Sub btn4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn4.Click
         Dim oIData As IDataObject
-        oIData = Clipboard.GetDataObject()
+        oIData = If(Clipboard.GetDataObject(), New DataObject())
         ' Mit der Funktion SetContent wird die Skill- oder Zaubertabelle eingestellt
         SetContent(4)
         ' SetContent(4) runs before this check, so the view switches even when the clipboard is

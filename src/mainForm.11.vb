@@ -25,7 +25,7 @@ Partial Public Class mainForm
 
     Private Sub btnR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnR.Click
         Dim i, p1, p2, i_Welt As Integer
-        Dim text As System.Windows.Forms.IDataObject = Clipboard.GetDataObject
+        Dim text As System.Windows.Forms.IDataObject = If(Clipboard.GetDataObject, New DataObject)
         If (text.GetDataPresent(DataFormats.Text)) Then
             ' The padding keeps the fixed-length Substring reads below in range when a label sits
             ' near the end of the copied text.
@@ -319,7 +319,7 @@ Partial Public Class mainForm
 
     Private Sub btnK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnK.Click
         Dim start, start1, start2 As Integer
-        Dim text As System.Windows.Forms.IDataObject = Clipboard.GetDataObject
+        Dim text As System.Windows.Forms.IDataObject = If(Clipboard.GetDataObject, New DataObject)
         If (text.GetDataPresent(DataFormats.Text)) Then
             Dim Kampfwerte As String = text.GetData(DataFormats.Text).ToString
             ' Reports containing this label are skipped without a message.

@@ -262,7 +262,7 @@ Partial Public Class mainForm
         Dim iVerXP As Integer = -1
         Dim sSpName As String
         Dim iSpie As Integer
-        Dim curClip As IDataObject = Clipboard.GetDataObject()
+        Dim curClip As IDataObject = If(Clipboard.GetDataObject(), New DataObject())
         If curClip.GetDataPresent(DataFormats.Text) Then
             Dim curClipString As String = curClip.GetData(DataFormats.Text).ToString()
             ' The padding keeps the fixed-length Substring reads below from running past the end
@@ -400,7 +400,7 @@ Partial Public Class mainForm
         Dim iSpRas As Integer = -1
         Dim iSpie As Integer = cboWelt.SelectedIndex
         Dim sPfad As String
-        Dim curClip As IDataObject = Clipboard.GetDataObject()
+        Dim curClip As IDataObject = If(Clipboard.GetDataObject(), New DataObject())
         If Not curClip.GetDataPresent(DataFormats.Text) Then
             MsgBox("In der Zwischenablage befindet sich kein Text!" & vbCrLf & vbCrLf & "Um diese Funktion zu nutzen, kopiere bitte den gesamten Text des" & vbCrLf & _
                     "Kampfberichtes mit dem Spieler in die Zwischenablage.", MsgBoxStyle.Information, _
@@ -415,7 +415,7 @@ Partial Public Class mainForm
         iPosGegner = InStr(curClipString, "Gegner Name: ")
         ' The opening parenthesis after the opponent's name ends the name and starts the
         ' experience value read into iKP.
-        iPosRasse = InStr(iPosGegner, curClipString, " (")
+        iPosRasse = InStr(iPosGegner + 1, curClipString, " (")
         iPosEnde = InStr(curClipString, "Gegner Lebenspunkte vor dem Angriff: ")
         If iPosGegner > 0 And iPosPosition > 0 And iPosRasse > 0 And iPosEnde > 0 Then
             Try

@@ -58,6 +58,15 @@ Friend Module App
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Leaves the clipboard with no owner, as when nothing was copied since the session began.</summary>
+    Friend Sub Unclip()
+        Clip("")
+        For Each owner As Process In Process.GetProcessesByName("xclip")
+            owner.Kill()
+        Next
+        Threading.Thread.Sleep(500)
+    End Sub
+
     Friend Function ClipText() As String
         Return Clipboard.GetText()
     End Function

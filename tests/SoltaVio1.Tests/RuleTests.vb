@@ -38,6 +38,33 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub PastesOnAnEmptyClipboardShowTheProgramsMessage()
+        Dim form As mainForm = Start()
+        Unclip()
+        Using boxes As New Dialogs("OK")
+            For Each paste As Button In {form.btn1, form.btnR, form.btnK, form.btn2, form.btnZ, form.btnN, form.btn4}
+                paste.PerformClick()
+            Next
+            Assert.Equal(5, boxes.Shown.Count)
+            Assert.All(boxes.Shown, Sub(box) Assert.Contains("In der Zwischenablage befindet sich kein Text!", box))
+        End Using
+        Assert.True(form.Visible)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PlayerFromAFightReportWithoutItsNameLineShowsTheProgramsMessage()
+        Dim form As mainForm = Start()
+        form.btn2.PerformClick()
+        Clip("Gegner Angriffsstärke (inklusive Waffen): 30" & vbCrLf & "Gegner Verteidigungsstärke: 12" & vbCrLf & "Gegner Lebenspunkte vor dem Angriff: 80" & vbCrLf)
+        Using boxes As New Dialogs("OK")
+            form.btnN.PerformClick()
+            Assert.Equal({"Spieler aus einem Kampfbericht aktualisieren/hinzufügen: Um diese Funktion zu nutzen, kopiere bitte den gesamten Text des" & vbCrLf & "Kampfberichtes mit dem Spieler in die Zwischenablage."}, boxes.Shown)
+        End Using
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub CheckNOAndCheckStr()
         Dim form As mainForm = Start()
         Assert.Equal({"12", "1", "1", "78"}, {"1a2 3", "", "abc", "7)" & vbCrLf & "8"}.Select(Function(text) CStr(Rule(form, "CheckNO", text))))
