@@ -85,7 +85,7 @@ Partial Public Class mainForm
                 ' position p2 makes p1 + p2 the character right after the slash, so the second
                 ' number of "(50 / 50)" is read.
                 p2 = InStr(splitText.Substring(p1, 22), "/")
-                i = CheckNO(splitText.Substring(p1 + p2, 6))
+                i = CheckNO(splitText.Substring(p1 + p2, 6).Trim)
                 txtLP.Text = i
                 arrMe(i_Welt).LP = i
             End If

@@ -65,6 +65,16 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub CharacterTextReadsTheSecondLpNumberWithSpacesAroundTheSlash()
+        Dim form As mainForm = Start()
+        form.btn1.PerformClick()
+        Clip("Merlows Oase (Erfahrung: 0 / Erfahrungsstufe: 1)" & vbCrLf & "Lebenspunkte: (80 / 95)" & vbCrLf & "Geld: 10" & vbCrLf)
+        form.btnR.PerformClick()
+        Assert.Equal("95", form.txtLP.Text)
+        form.Close()
+    End Sub
+
+    <Fact>
     Public Sub CheckNOAndCheckStr()
         Dim form As mainForm = Start()
         Assert.Equal({"12", "1", "1", "78"}, {"1a2 3", "", "abc", "7)" & vbCrLf & "8"}.Select(Function(text) CStr(Rule(form, "CheckNO", text))))
