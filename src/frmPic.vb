@@ -18,7 +18,7 @@ Public Class frmPic
 
     Public Sub setValues(ByVal strName As String, ByVal strWelt As String)
         ' Release the old image and its file lock before the next load picks a temp name.
-        If blnLoaded = True AndAlso pbXPBild.Image IsNot Nothing Then pbXPBild.Image.Dispose()
+        If blnLoaded = True AndAlso pbXPBild.Image IsNot Nothing Then pbXPBild.Image.Dispose() : pbXPBild.Image = Nothing
         strSpieler = strName
         strServer = strWelt
         ' Before the first Load, only the values are stored, and frmPic_Load does the download.
@@ -78,6 +78,7 @@ Public Class frmPic
             ' A Bitmap built from a file keeps that file locked until it is disposed.
             pbXPBild.Image = CType(New Bitmap(sVersion), Image)
         Catch ex As Exception
+            MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, 48, "Fehler beim Bilddownload von xpbilder.example")
         End Try
     End Sub
 

@@ -15,9 +15,10 @@ Partial Public Class mainForm
         Dim strText As String
         Dim strError As String
         Dim strPathINI As String = ApplicationPath() & "\vbfwkr_ini.txt"
+        Dim objReader As StreamReader = Nothing
 
         Try
-            Dim objReader As New StreamReader(strPathINI)
+            objReader = New StreamReader(strPathINI)
 
             strText = objReader.ReadLine
             Do Until strText Is Nothing
@@ -178,16 +179,17 @@ Partial Public Class mainForm
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
-
+            If Not objReader Is Nothing Then objReader.Close()
         End Try
     End Sub
     Private Function readingCFG(ByVal blnAll As Boolean) As String
         Dim strText As String
         Dim strError As String
         Dim strPathCFG As String = ApplicationPath() & "\vbfwkr.cfg"
+        Dim objReader As StreamReader = Nothing
 
         Try
-            Dim objReader As New StreamReader(strPathCFG)
+            objReader = New StreamReader(strPathCFG)
             Do
                 ' With blnAll the whole file is returned unparsed, and the fallbacks below are
                 ' skipped.
@@ -259,7 +261,7 @@ Partial Public Class mainForm
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         Finally
-
+            If Not objReader Is Nothing Then objReader.Close()
         End Try
 
         ' This runs even after a read error, so there is always at least one world and one race.
@@ -488,6 +490,7 @@ Partial Public Class mainForm
         Dim lngLen As Integer
         Dim intInnerPos As Integer
         Dim i As Integer = 0
+        Dim objReader As StreamReader = Nothing
 
         ReDim Preserve arrNPC(i)
 
@@ -501,16 +504,15 @@ Partial Public Class mainForm
 
         Try
             If Dir(strPathText) = "" Then Exit Sub
-            Dim objReader As New StreamReader(strPathText)
-            ' An empty line also ends the loop, since "" equals vbNullString in VB. That line
-            ' still adds one entry before the loop stops.
+            objReader = New StreamReader(strPathText)
+            ' Empty lines are skipped, since "" equals Nothing in the <> test below.
             Do
                 strText = objReader.ReadLine
                 ' A line starting with "Eigene" is replaced by the line after it.
                 If strText Like "Eigene*" Then
                     strText = objReader.ReadLine()
                 End If
-                If Not strText Is Nothing Then
+                If strText <> "" Then
                     lngLen = strText.Length
                     intInnerPos = strText.IndexOf(";")
 
@@ -548,11 +550,13 @@ Partial Public Class mainForm
                     End With
 
                 End If
-            Loop Until strText = vbNullString
+            Loop Until strText Is Nothing
             objReader.Close()
 
         Catch Exception As Exception
             MsgBox(Exception.Message, MsgBoxStyle.Exclamation)
+        Finally
+            If Not objReader Is Nothing Then objReader.Close()
         End Try
 
     End Sub

@@ -75,7 +75,7 @@ Partial Public Class mainForm
                             End Select
                     End Select
                 End If
-            Loop Until strInLine = Nothing
+            Loop Until strInLine Is Nothing
             sr.Close()
         Catch e As System.Exception
             MsgBox("Ein Fehler trat beim Einlesen von spieler.txt auf." & vbNewLine & vbNewLine & e.Message, MsgBoxStyle.Critical)
@@ -136,7 +136,7 @@ Partial Public Class mainForm
 
             Do
                 strInLine = sr.ReadLine()
-                If Not strInLine Is Nothing Then
+                If strInLine <> "" Then
                     ' Lines whose first field starts with "[" are section headers and produce no
                     ' row.
                     Select Case Strings.Left(getTxtZwSep(strInLine, 1, False), 1)
@@ -157,7 +157,7 @@ Partial Public Class mainForm
                     End Select  'Erste Stelle des Eingabestrings
                 End If
 
-            Loop Until strInLine = Nothing
+            Loop Until strInLine Is Nothing
             sr.Close()
 
         Catch e As System.Exception

@@ -161,6 +161,10 @@ Public Class JobTests
         form.btn2.PerformClick()
         Assert.Equal({"Dummy-Spieler", "Bobby"}, form.cboSpieler.Items.Cast(Of String)())
         form.Close()
+        form = Start("spieler.txt", "0;Anna;0;1;1;1;1;" & vbCrLf & vbCrLf & "0;Bert;0;1;1;1;1;")
+        form.btn2.PerformClick()
+        Assert.Equal({"Dummy-Spieler", "Anna", "Bert"}, form.cboSpieler.Items.Cast(Of String)())
+        form.Close()
     End Sub
 
     <Fact>
@@ -221,6 +225,10 @@ Public Class JobTests
         form.btnP.PerformClick()
         Dim picture As frmPic = Application.OpenForms.OfType(Of frmPic)().Single()
         Assert.Equal(New Size(20, 10), picture.pbXPBild.Image.Size)
+        Using boxes As New Dialogs("OK")
+            picture.setValues("Cleo", form.cboWelt.Text)
+        End Using
+        Assert.True(picture.Visible)
         picture.Close()
         Clip("-")
         form.btn4.PerformClick()
@@ -273,6 +281,15 @@ Public Class JobTests
         Assert.True(form.grp4.Visible)
         Assert.Equal({"Bert", "Anna", "Cleo"}, Enumerable.Range(0, 3).Select(Function(row) CStr(form.dgLdB(row, 0))))
         Assert.Equal({"Markt", "Markt", "unbekanntes Feld"}, Enumerable.Range(0, 3).Select(Function(row) CStr(form.dgLdB(row, 2))))
+        form.Close()
+        form = Start("map.txt", "70;102;Markt" & vbCrLf & vbCrLf & "71;102;Waldrand" & vbCrLf & vbCrLf & "72;102;Wiese")
+        form.chkFieldNames.Checked = True
+        Clip(Observation)
+        Using boxes As New Dialogs("OK")
+            Key(form, Keys.F4)
+            Assert.Empty(boxes.Shown)
+        End Using
+        Assert.Equal("Waldrand", CStr(form.dgLdB(0, 2)))
         form.Close()
     End Sub
 

@@ -118,7 +118,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub ReadingNpcLineForms()
-        Dim form As mainForm = Start("npc.txt", "Ork;5" & vbCrLf & "Nur Name" & vbCrLf & "Eigene NPCs" & vbCrLf & "Wolf;4;20" & vbCrLf & "A;1;2;3")
+        Dim form As mainForm = Start("npc.txt", "Ork;5" & vbCrLf & vbCrLf & "Nur Name" & vbCrLf & "Eigene NPCs" & vbCrLf & "Wolf;4;20" & vbCrLf & "A;1;2;3")
         form.btn1.PerformClick()
         Dim names As String() = form.cboNPC.Items.Cast(Of String)().ToArray()
         Assert.Equal(5, names.Length)
