@@ -65,6 +65,8 @@ Public Class frmPic
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, 48, "Fehler beim Bilddownload von xpbilder.example")
             Exit Sub
+        Finally
+            wc.Dispose()
         End Try
 
         If System.IO.File.Exists(sVersion) = False Then
@@ -104,7 +106,7 @@ Public Class frmPic
     Private Sub frmPic_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         Try
             ' Dispose the image first, or its lock makes the delete fail.
-            pbXPBild.Image.Dispose()
+            If Not pbXPBild.Image Is Nothing Then pbXPBild.Image.Dispose()
             System.IO.File.Delete(sVersion)
         Catch ex As Exception
         End Try

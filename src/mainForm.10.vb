@@ -275,6 +275,7 @@ Partial Public Class mainForm
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly)
+            OpenFileDialog1.Dispose()
             Exit Sub
         End Try
         OpenFileDialog1.Dispose()

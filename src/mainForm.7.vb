@@ -29,6 +29,7 @@ Partial Public Class mainForm
                 .Name = "Dummy-Spieler" : .intRasse = 0
             End With
         Next
+        Dim sr As StreamReader = Nothing
         Try
             If Dir(strPath2Files) = "" Then Exit Sub
             Dim i As Integer
@@ -36,7 +37,7 @@ Partial Public Class mainForm
             Dim strInLine As String, intStartCounting As Integer
 
             i = 0
-            Dim sr As StreamReader = New StreamReader(strPath2Files)
+            sr = New StreamReader(strPath2Files)
             Do
                 strInLine = sr.ReadLine()
 
@@ -79,6 +80,8 @@ Partial Public Class mainForm
             sr.Close()
         Catch e As System.Exception
             MsgBox("Ein Fehler trat beim Einlesen von spieler.txt auf." & vbNewLine & vbNewLine & e.Message, MsgBoxStyle.Critical)
+        Finally
+            If Not sr Is Nothing Then sr.Close()
         End Try
     End Sub
     Public Sub readingMap()
@@ -90,6 +93,7 @@ Partial Public Class mainForm
         ' again in this run. A missing file exits before the flag is set, so a later call tries
         ' again.
         If a Then Exit Sub
+        Dim sr As StreamReader = Nothing
 
         Try
             If Dir(strPath2Files) = "" Then Exit Sub
@@ -98,7 +102,7 @@ Partial Public Class mainForm
             Dim strCurField As String
 
             i = 0
-            Dim sr As StreamReader = New StreamReader(strPath2Files)
+            sr = New StreamReader(strPath2Files)
             Dim currentRow As DataRow
             'Die DataTable soll "mapTable" heißen.
             Dim MyTable As DataTable = New DataTable("mapTable")
@@ -162,6 +166,8 @@ Partial Public Class mainForm
 
         Catch e As System.Exception
             MsgBox("Ein Fehler trat beim Einlesen von map.txt auf." & vbNewLine & vbNewLine & e.Message, MsgBoxStyle.Critical)
+        Finally
+            If Not sr Is Nothing Then sr.Close()
         End Try
         a = True
     End Sub
@@ -469,17 +475,22 @@ Partial Public Class mainForm
             Case 4
                 'Setzt Hintergrundbild
                 If strParam = "" Then
+                    If Not Me.BackgroundImage Is Nothing Then Me.BackgroundImage.Dispose()
                     Me.BackgroundImage = Nothing
                     strPathBackgroundImage = ""
                 Else
                     Try
-                        ' If loading fails, the old background stays visible but its path is
-                        ' cleared, so savingINI writes an empty entry.
+                        ' If loading fails, the background is removed and its path cleared, so
+                        ' savingINI writes an empty entry.
                         Dim bmpNew As Bitmap = CType(Image.FromFile(strParam), Bitmap)
+                        If Not Me.BackgroundImage Is Nothing Then Me.BackgroundImage.Dispose()
                         Me.BackgroundImage = bmpNew
                         strPathBackgroundImage = Replace(strParam, ApplicationPath(), "", 1, -1, CompareMethod.Text)
                     Catch e As System.Exception
+                        If Not Me.BackgroundImage Is Nothing Then Me.BackgroundImage.Dispose()
+                        Me.BackgroundImage = Nothing
                         strPathBackgroundImage = ""
+                        MsgBox(e.Message, MsgBoxStyle.Exclamation)
                     End Try
                 End If
             Case 5
