@@ -1,4 +1,0 @@
-Partial Public Class mainForm
-    Inherits System.Windows.Forms.Form
-
-End Class
