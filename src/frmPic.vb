@@ -51,8 +51,8 @@ Public Class frmPic
         ' then temp1.png.
         Do
             Try
-                sVersion = Pfad & "temp" & lVersion & ".png"
-                System.IO.File.Delete(sVersion)
+                sTempFile = Pfad & "temp" & lVersion & ".png"
+                System.IO.File.Delete(sTempFile)
                 bFertig = True
             Catch ex As Exception
                 lVersion += 1
@@ -61,7 +61,7 @@ Public Class frmPic
 
         Try
             sLinkUrl = ToUrl
-            wc.DownloadFile(ToUrl, sVersion)
+            wc.DownloadFile(ToUrl, sTempFile)
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, 48, "Fehler beim Bilddownload von xpbilder.example")
             Exit Sub
@@ -69,7 +69,7 @@ Public Class frmPic
             wc.Dispose()
         End Try
 
-        If System.IO.File.Exists(sVersion) = False Then
+        If System.IO.File.Exists(sTempFile) = False Then
             MsgBox("Bild konnte nicht heruntergeladen werden.", 48)
             Exit Sub
         End If
@@ -78,7 +78,7 @@ Public Class frmPic
 
         Try
             ' A Bitmap built from a file keeps that file locked until it is disposed.
-            pbXPBild.Image = CType(New Bitmap(sVersion), Image)
+            pbXPBild.Image = CType(New Bitmap(sTempFile), Image)
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, 48, "Fehler beim Bilddownload von xpbilder.example")
         End Try
@@ -88,7 +88,7 @@ Public Class frmPic
     Private strSpieler As String
     Private strServer As String
     Private blnLoaded As Boolean
-    Private sVersion As String
+    Private sTempFile As String
     Private sLinkUrl As String
 #End Region
 
@@ -107,7 +107,7 @@ Public Class frmPic
         Try
             ' Dispose the image first, or its lock makes the delete fail.
             If Not pbXPBild.Image Is Nothing Then pbXPBild.Image.Dispose()
-            System.IO.File.Delete(sVersion)
+            System.IO.File.Delete(sTempFile)
         Catch ex As Exception
         End Try
         blnLoaded = False

@@ -436,7 +436,7 @@ Partial Public Class mainForm
         Public Name As String
         Public A As Byte
         Public LP As Byte
-        Public int As Byte
+        Public I As Byte
     End Structure
 
     Private Structure myAccounts

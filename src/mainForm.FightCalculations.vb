@@ -6,7 +6,7 @@ Imports System.Xml.Serialization
 Partial Public Class mainForm
     Inherits System.Windows.Forms.Form
 
-    Private a As Boolean
+    Private blnMapRead As Boolean
     Private d As Integer
 
     ' Hier beginnt altes Zeug der Klasse

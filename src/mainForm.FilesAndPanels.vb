@@ -5,7 +5,7 @@ Partial Public Class mainForm
 
 #Region " Deklaration von Konstanten, Strukturen, Variablen,... "
 
-    Private b As Integer
+    Private intShownContent As Integer
 
 #End Region
 
@@ -92,7 +92,7 @@ Partial Public Class mainForm
         ' The flag is set at the end even when reading failed, so a broken map.txt is not read
         ' again in this run. A missing file exits before the flag is set, so a later call tries
         ' again.
-        If a Then Exit Sub
+        If blnMapRead Then Exit Sub
         Dim sr As StreamReader = Nothing
 
         Try
@@ -169,7 +169,7 @@ Partial Public Class mainForm
         Finally
             If Not sr Is Nothing Then sr.Close()
         End Try
-        a = True
+        blnMapRead = True
     End Sub
 
     Private Sub savingKampfbericht(ByVal strName As String, ByVal strText As String)
@@ -325,9 +325,9 @@ Partial Public Class mainForm
                 Call ChangeWindowSize(-1, False)
         End Select
 
-        ' b holds the panel currently shown. Choosing the same panel again does not touch
-        ' visibility or layout.
-        If b = intParam Then
+        ' intShownContent holds the panel currently shown. Choosing the same panel again does not
+        ' touch visibility or layout.
+        If intShownContent = intParam Then
             'Nichts tun, da neuer Inhalt bereits angezeigt wird
         Else
             ' Each tab is 36 pixels wide. For example, panel 4 puts the cursor at 6 + 3 * 36 =
@@ -416,12 +416,12 @@ Partial Public Class mainForm
                         .Left = 6
                         .Top = 42
                     End With
-                ' Any other value hides all groups but is still stored in b.
+                ' Any other value hides all groups but is still stored in intShownContent.
                 Case Else
             End Select
         End If
 
-        b = intParam
+        intShownContent = intParam
     End Sub
     Private Sub ChangeColors(ByVal intParam As Long, ByVal colParam As Color, Optional ByVal strParam As String = "")
         ' Ändert Farben und Hintergründe aller Objekte

@@ -437,7 +437,7 @@ Partial Public Class mainForm
         intLP_Rasse = Max(0, arrMe(intAkaWelt).LP - arrRassen(cboRasse.SelectedIndex).LP)
 
         ' The divisor is 1000/12, about 83.33, so 2050 XP counts as 24.
-        intStärkeItems = Max(0, arrMe(intAkaWelt).I - arrRassen(cboRasse.SelectedIndex).Int - Abrunden(arrMe(intAkaWelt).XP / (intAkaXP * 10 / 12)))
+        intStärkeItems = Max(0, arrMe(intAkaWelt).I - arrRassen(cboRasse.SelectedIndex).I - Abrunden(arrMe(intAkaWelt).XP / (intAkaXP * 10 / 12)))
 
         If intParam <= 0 Then
             ' 130 XP per Stärke, 100 per LP and 40 per Int academy. For 10, 5 and 3 with the inner

@@ -13,7 +13,7 @@ Partial Public Class mainForm
 #Region " Reading *.INI and *.CFG "
     Private Sub readingINI()
         Dim strText As String
-        Dim strError As String
+        Dim strKey As String
         Dim strPathINI As String = ApplicationPath() & "\vbfwkr_ini.txt"
         Dim objReader As StreamReader = Nothing
 
@@ -24,33 +24,33 @@ Partial Public Class mainForm
             Do Until strText Is Nothing
                 ' Lines starting with "[" are section headers and are skipped.
                 If Strings.Left(strText, 1) <> "[" Then
-                    strError = getTextINI(strText, True)
-                    If strError <> "" Then
+                    strKey = getTextINI(strText, True)
+                    If strKey <> "" Then
                         Dim strContent As String = getTextINI(strText, False)
-                        Dim intFreeLow As Integer
+                        Dim intPosition As Integer
 
-                        Select Case strError
+                        Select Case strKey
                             Case "Fensterposition X"
                                 If IsNumeric(strContent) Then
                                     ' IsNumeric accepts decimals, and the assignment rounds them
                                     ' to an Integer.
-                                    intFreeLow = strContent
+                                    intPosition = strContent
                                 End If
                                 ' Out-of-range positions fall back to 100, so -5 and 2000 both
                                 ' give 100.
-                                If intFreeLow < 0 Or intFreeLow > 1600 Then
-                                    intFreeLow = 100
+                                If intPosition < 0 Or intPosition > 1600 Then
+                                    intPosition = 100
                                 End If
-                                Me.Left = intFreeLow
+                                Me.Left = intPosition
 
                             Case "Fensterposition Y"
                                 If IsNumeric(strContent) Then
-                                    intFreeLow = strContent
+                                    intPosition = strContent
                                 End If
-                                If intFreeLow < 0 Or intFreeLow > 1600 Then
-                                    intFreeLow = 100
+                                If intPosition < 0 Or intPosition > 1600 Then
+                                    intPosition = 100
                                 End If
-                                Me.Top = intFreeLow
+                                Me.Top = intPosition
 
                             Case "Fenster im Vordergrund"
                                 If strContent = "True" Then
@@ -143,18 +143,18 @@ Partial Public Class mainForm
                                 End If
 
                             Case Else
-                                If strError.StartsWith("W-id") Then
+                                If strKey.StartsWith("W-id") Then
                                     ' The appended space lets a one-letter field code sit at the
                                     ' end. "W-id03 A" becomes "W-id03 A ", so Substring(4, 2)
                                     ' gives world 03 and Substring(7, 2) gives "A ".
-                                    strError &= " "
-                                    Dim i As Integer = CInt(CheckNO(strError.Substring(4, 2)))
+                                    strKey &= " "
+                                    Dim i As Integer = CInt(CheckNO(strKey.Substring(4, 2)))
                                     ' arrMe is sized by readingCFG, with one slot per world.
                                     ' Indexes beyond the last world are ignored.
                                     If i <= UBound(arrMe) Then
 
                                         With arrMe(i)
-                                            Select Case strError.Substring(7, 2)
+                                            Select Case strKey.Substring(7, 2)
                                                 Case "Ra" : .Rasse = CInt(CheckNO(strContent))
                                                 Case "A " : .A = CInt(CheckNO(strContent))
                                                 Case "V " : .V = CInt(CheckNO(strContent))
@@ -184,7 +184,7 @@ Partial Public Class mainForm
     End Sub
     Private Function readingCFG(ByVal blnAll As Boolean) As String
         Dim strText As String
-        Dim strError As String
+        Dim strKey As String
         Dim strPathCFG As String = ApplicationPath() & "\vbfwkr.cfg"
         Dim objReader As StreamReader = Nothing
 
@@ -202,13 +202,13 @@ Partial Public Class mainForm
                     ' At end of file strText is Nothing. The Is Nothing test keeps it out of the
                     ' parser, and the loop ends on it.
                     If Strings.Left(strText, 1) <> "[" And Not (strText Is Nothing) Then
-                        strError = getTextINI(strText, True)
+                        strKey = getTextINI(strText, True)
                         ' Keys of two characters or fewer are ignored.
-                        If Len(strError) > 2 Then
+                        If Len(strKey) > 2 Then
                             Dim strContent As String = getTextINI(strText, False)
                             Dim i As Integer
 
-                            Select Case strError
+                            Select Case strKey
                                 Case "Welt+"
                                     ' At most 20 worlds are taken, and further entries are
                                     ' skipped.
@@ -229,24 +229,24 @@ Partial Public Class mainForm
                                         dblPixelFactor = 1
                                     End If
                                 Case Else
-                                    If strError.StartsWith("Rasse") Then
+                                    If strKey.StartsWith("Rasse") Then
                                         ' Keys look like "Rasse03 A". Characters 5 and 6 are the
                                         ' race number, counted from 1, and character 8 is the
                                         ' field letter. Only numbers 1 to 16 are accepted.
-                                        i = CInt(strError.Substring(5, 2))
+                                        i = CInt(strKey.Substring(5, 2))
                                         If i < 17 Then
                                             ' Races must appear in ascending number order. A lower
                                             ' number after a higher one shrinks the array and
                                             ' drops the higher entries.
                                             ReDim Preserve arrRassen(i - 1)
                                             With arrRassen(i - 1)
-                                                Select Case strError.Substring(8, 1)
+                                                Select Case strKey.Substring(8, 1)
                                                     Case "N" : .Name = strContent
                                                     ' CByte throws above 255, and the outer Catch then
                                                     ' stops reading the rest of the file.
                                                     Case "A" : .A = CByte(strContent)
                                                     Case "L" : .LP = CByte(strContent)
-                                                    Case "I" : .int = CByte(strContent)
+                                                    Case "I" : .I = CByte(strContent)
                                                 End Select
                                             End With
                                         End If
@@ -553,8 +553,8 @@ Partial Public Class mainForm
             Loop Until strText Is Nothing
             objReader.Close()
 
-        Catch Exception As Exception
-            MsgBox(Exception.Message, MsgBoxStyle.Exclamation)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
             If Not objReader Is Nothing Then objReader.Close()
         End Try

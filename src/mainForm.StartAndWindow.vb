@@ -145,20 +145,20 @@ Partial Public Class mainForm
 #End Region
 
     'nur eine Instanz möglich
-    Private Shared F As Boolean
+    Private Shared blnStarted As Boolean
     <STAThread()>
     Public Shared Sub Main()
-        ' Application.Run blocks until the form is closed, so F is set only after the form's
-        ' message loop has ended.
-        If Not F Then
+        ' Application.Run blocks until the form is closed, so blnStarted is set only after the
+        ' form's message loop has ended.
+        If Not blnStarted Then
             Application.EnableVisualStyles()
             Application.DoEvents()
             Application.Run(New mainForm())
         End If
-        F = True
+        blnStarted = True
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub mainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Stays True while combos and lists are filled during loading. It is reset before
         ' SetContent and before the two saved selections are applied, so those changes run with it
         ' False.
@@ -276,7 +276,7 @@ Partial Public Class mainForm
         ShowWindow(Me.Handle, 9)
     End Sub
 
-    Private Sub Form1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
+    Private Sub mainForm_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
         'Fenstergröße ändern
         ChangeWindowSize(e.Delta, False)
     End Sub
@@ -297,7 +297,7 @@ Partial Public Class mainForm
         WindowState = FormWindowState.Minimized
     End Sub
 
-    Private Sub Form1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub mainForm_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' Every restore path also sets ShowInTaskbar to False, so the window never shows up in the
         ' taskbar.
         If WindowState = FormWindowState.Minimized Then ShowInTaskbar = False
