@@ -63,14 +63,14 @@ Public Class frmPic
             sLinkUrl = ToUrl
             wc.DownloadFile(ToUrl, sTempFile)
         Catch ex As Exception
-            MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, 48, "Fehler beim Bilddownload von xpbilder.example")
+            MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, MsgBoxStyle.Exclamation, "Fehler beim Bilddownload von xpbilder.example")
             Exit Sub
         Finally
             wc.Dispose()
         End Try
 
         If System.IO.File.Exists(sTempFile) = False Then
-            MsgBox("Bild konnte nicht heruntergeladen werden.", 48)
+            MsgBox("Bild konnte nicht heruntergeladen werden.", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
 
@@ -80,7 +80,7 @@ Public Class frmPic
             ' A Bitmap built from a file keeps that file locked until it is disposed.
             pbXPBild.Image = CType(New Bitmap(sTempFile), Image)
         Catch ex As Exception
-            MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, 48, "Fehler beim Bilddownload von xpbilder.example")
+            MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, MsgBoxStyle.Exclamation, "Fehler beim Bilddownload von xpbilder.example")
         End Try
     End Sub
 
@@ -155,7 +155,7 @@ Public Class frmPic
     End Function
 
     Private Sub pbXPBild_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbXPBild.Click
-        MsgBox(sLinkUrl, 64)
+        MsgBox(sLinkUrl, MsgBoxStyle.Information)
     End Sub
 
 End Class

@@ -518,24 +518,24 @@ Partial Public Class mainForm
     End Sub
     Private Sub mainForm_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyCode
-            Case 115       'F4
+            Case Keys.F4
                 btn4.PerformClick()
                 Exit Select
-            Case 112 To 114, 116 To 119 'F1 - F3, F5 - F8
+            Case Keys.F1 To Keys.F3, Keys.F5 To Keys.F8
                 ' Key codes 112 to 119 are F1 to F8, so F1 gives 1 and F8 gives 8; F4 is handled
                 ' above.
                 SetContent(e.KeyCode - 111)
                 Exit Select
-            Case 120        'F9
+            Case Keys.F9
                 btnMinimize.PerformClick()
                 Exit Select
-            Case 121        'F10
+            Case Keys.F10
                 btnMinimizeToTop.PerformClick()
                 Exit Select
-            Case 123        'F12
+            Case Keys.F12
                 btnClose.PerformClick()
                 Exit Select
-            Case 27         'ESC
+            Case Keys.Escape
                 Me.Close()
                 Exit Select
         End Select

@@ -315,7 +315,7 @@ Partial Public Class mainForm
         Dim intGroupBoxes As Integer
         ' The folded height is found by comparing with the same product that gets assigned below.
         ' Both conversions round the same way, so the test matches.
-        If (Me.Height = CInt(41 * dblPixelFactor) And intParam <= 0) Or blnParam Then
+        If (Me.Height = CInt(MIN_HEIGHT * dblPixelFactor) And intParam <= 0) Or blnParam Then
             ' The open height depends on the lowest visible group box. All heights are scaled by
             ' dblPixelFactor.
             If grp3.Visible Or grp4.Visible Then intGroupBoxes = 463 * dblPixelFactor _
@@ -331,7 +331,7 @@ Partial Public Class mainForm
                 .TextAlign = System.Drawing.ContentAlignment.TopCenter
             End With
         Else
-            If Me.Height > CInt(41 * dblPixelFactor) And intParam >= 0 Then
+            If Me.Height > CInt(MIN_HEIGHT * dblPixelFactor) And intParam >= 0 Then
                 ' Processes pending messages first. If blnEnter is set by then, the window stays
                 ' open.
                 If intParam = 99 Then
@@ -339,7 +339,7 @@ Partial Public Class mainForm
                     If blnEnter Then Exit Sub
                 End If
                 With Me
-                    .Size = New System.Drawing.Size(.Width, 41 * dblPixelFactor)
+                    .Size = New System.Drawing.Size(.Width, MIN_HEIGHT * dblPixelFactor)
                 End With
                 With btnMinimizeToTop
                     .Text = "1"
@@ -541,14 +541,14 @@ Partial Public Class mainForm
                 Case 0
                     ' lngXP here is the budget after the deductions.
                     strAkaLimit = lngXP & " max. verfügbares Aka-Limit für LP und Stärke" & vbCrLf
-                    strAkaLimit = strAkaLimit & intBestLP & " LP und " & intBestStärke & " Stärke - empfohlene Akakombination (" & intBestLP * 100 + intBestStärke * 130 & ")" & vbCrLf
+                    strAkaLimit = strAkaLimit & intBestLP & " LP und " & intBestStärke & " Stärke - empfohlene Akakombination (" & intBestLP * intAkaXP + intBestStärke * 130 & ")" & vbCrLf
                     strAkaLimit = strAkaLimit & Abrunden((intBestLP + intLP_Rasse) * (1 + (intLPE / 100))) & " LP und " & Abrunden((intAW + intBestStärke - arrMe(cboWelt.SelectedIndex).AW) _
                               * (1 + (intPercent10 / 100))) + arrMe(cboWelt.SelectedIndex).AW & " Angriff - resultierende Gesamtwerte mit Waffe"
 
                 Case -1
                     strAkaLimit = "Gegner " & cboSpieler.Text & " (" & cboSpRasse.Text & ")" & vbCrLf & "hat A=" _
                             & intSpStärke & " / V=" & intSp_VW & " / LP=" & intSp_LP & vbCrLf & vbCrLf
-                    strAkaLimit = strAkaLimit & intBestLP & " LP und " & intBestStärke & " Stärke - empfohlene Akakombination (" & intBestLP * 100 + intBestStärke * 130 & ")" & vbCrLf
+                    strAkaLimit = strAkaLimit & intBestLP & " LP und " & intBestStärke & " Stärke - empfohlene Akakombination (" & intBestLP * intAkaXP + intBestStärke * 130 & ")" & vbCrLf
                     strAkaLimit = strAkaLimit & Abrunden((intBestLP + intLP_Rasse) * (1 + (intLPE / 100))) & " LP und " & Abrunden((intAW + intBestStärke - arrMe(cboWelt.SelectedIndex).AW) _
                               * (1 + (intPercent10 / 100))) + arrMe(cboWelt.SelectedIndex).AW & " Angriff - resultierende Gesamtwerte mit Waffe"
                 Case Else
@@ -557,7 +557,7 @@ Partial Public Class mainForm
                     strAkaLimit = lblResultAka3.Text
                     ' Shows the XP typed into txtXP plus the step, so txtXP must hold a whole
                     ' number.
-                    strAkaLimit = strAkaLimit & CInt(txtXP.Text) + Round((intParam) * intAkaXP) & " XP  -  " & intBestLP & " LP und " & intBestStärke & " Stärke  -  (" & intBestLP * 100 + intBestStärke * 130 & ")" & vbCrLf
+                    strAkaLimit = strAkaLimit & CInt(txtXP.Text) + Round((intParam) * intAkaXP) & " XP  -  " & intBestLP & " LP und " & intBestStärke & " Stärke  -  (" & intBestLP * intAkaXP + intBestStärke * 130 & ")" & vbCrLf
             End Select
             ' Only 0 writes lblResultAka2; negative and positive values both go to lblResultAka3.
             If intParam = 0 Then

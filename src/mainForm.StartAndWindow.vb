@@ -273,7 +273,7 @@ Partial Public Class mainForm
         ' shortcuts named in the tooltips rely on.
         KeyPreview = True
         Application.DoEvents()
-        ShowWindow(Me.Handle, 9)
+        ShowWindow(Me.Handle, SW_RESTORE)
     End Sub
 
     Private Sub mainForm_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseWheel
@@ -352,7 +352,7 @@ Partial Public Class mainForm
         ShowInTaskbar = False
         Visible = True
         Me.BringToFront()
-        ShowWindow(Me.Handle, 9)
+        ShowWindow(Me.Handle, SW_RESTORE)
     End Sub
 
     Private Sub MenuItemTray2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -370,7 +370,7 @@ Partial Public Class mainForm
             Me.BringToFront()
             ' Any error from ShowWindow is ignored so the restore still finishes.
             On Error Resume Next
-            ShowWindow(Me.Handle, 9)
+            ShowWindow(Me.Handle, SW_RESTORE)
             On Error GoTo 0
             Exit Sub
         End If
