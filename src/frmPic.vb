@@ -78,7 +78,7 @@ Public Class frmPic
 
         Try
             ' A Bitmap built from a file keeps that file locked until it is disposed.
-            pbXPBild.Image = CType(New Bitmap(sTempFile), Image)
+            pbXPBild.Image = New Bitmap(sTempFile)
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & vbNewLine & "URL: " & ToUrl, MsgBoxStyle.Exclamation, "Fehler beim Bilddownload von xpbilder.example")
         End Try
@@ -119,11 +119,10 @@ Public Class frmPic
     ''' </summary>
     Private Function CheckStr(ByVal strParam As String) As String
         If strParam = "" Or strParam Is Nothing Then Exit Function
-        Dim cTeil As String, strReturn As String, strTest As String
+        Dim cTeil As String, strReturn As String
 
         For Each cTeil In strParam
-            strTest = cTeil
-            Select Case strTest
+            Select Case cTeil
                 Case "ä", "Ä"
                     strReturn &= "%E4"
                 Case "ö", "Ö"

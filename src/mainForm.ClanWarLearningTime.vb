@@ -242,59 +242,59 @@ Partial Public Class mainForm
         End If
         Select Case cboChara.SelectedIndex
             Case 0      '### Asturianer DEF
-                m = CLng(200000)
+                m = 200000
             Case 1      '### Asturianer OFF
-                m = CLng(200000)
+                m = 200000
             Case 2      '### Basath
-                m = CLng(17200)
+                m = 17200
             Case 3      '### Caveaner
-                m = CLng(70000)
+                m = 70000
             Case 4      '### Famaraner
-                m = CLng(40000)
+                m = 40000
             Case 5      '### Fumaner
-                m = CLng(29000)
+                m = 29000
             Case 6      '### InAhSai
-                m = CLng(40000)
+                m = 40000
             Case 7      '### Itatsker
-                m = CLng(110000)
+                m = 110000
             Case 8      '### Kiuro
-                m = CLng(18000)
+                m = 18000
             Case 9      '### Otareaner
-                m = CLng(90000)
+                m = 90000
             Case 10     '### Saduhaner
-                m = CLng(58000)
+                m = 58000
             Case 11     '### Sarindogh
-                m = CLng(55000)
+                m = 55000
             Case 12     '### Tanatier
-                m = CLng(65000)
+                m = 65000
             Case 13     '### Vankaner
-                m = CLng(85000)
+                m = 85000
             Case 14     '### Xiabaner
-                m = CLng(0)     '### Xiabaner haben keinen Preis, deshalb muss hier reingegriffen werden ...
+                m = 0     '### Xiabaner haben keinen Preis, deshalb muss hier reingegriffen werden ...
             Case 15     '### Rhuter undEcohoth
-                m = CLng(120000)
+                m = 120000
             Case 16     '### Tarakaner
-                m = CLng(25000)
+                m = 25000
             Case 17     '### Oktadhaam
-                m = CLng(65000)
+                m = 65000
             Case 18     '### Haiji
-                m = CLng(93000)
+                m = 93000
             Case 19     '### Magalusia
-                m = CLng(30000)
+                m = 30000
             Case 20     '### BetaCorps
-                m = CLng(160000)
+                m = 160000
             Case 21     '### Arthra
-                m = CLng(80000)
+                m = 80000
             Case 22     '### Whelarians
-                m = CLng(75000)
+                m = 75000
             Case 23     '### Sinyara
-                m = CLng(85000)
+                m = 85000
             Case 24     '### Wyvarna
-                m = CLng(65000)
+                m = 65000
             Case 25     '### Wanderer
-                m = CLng(600000)
+                m = 600000
             Case 26     '### Sonderlerecht
-                m = CLng(250000)        '2.5er wird in der Zuweisung berechnet ...
+                m = 250000        '2.5er wird in der Zuweisung berechnet ...
         End Select
         ' Index 14, or any index without a case such as -1 when nothing is selected, leaves m at
         ' 0. That case uses a fixed 35000 without the 2.5 division. dblChara = 1 makes the LT

@@ -1,13 +1,10 @@
 Imports System.IO
-Imports SoltaVio._1.giveColor
-Imports SoltaVio._1.sortAB
 Imports System.Xml.Serialization
 
 Partial Public Class mainForm
     Inherits System.Windows.Forms.Form
 
     Private blnMapRead As Boolean
-    Private d As Integer
 
     ' Hier beginnt altes Zeug der Klasse
 
@@ -122,17 +119,7 @@ Partial Public Class mainForm
         Dim iGruppe As Double
         Dim strResult As String
         Dim intSchläge As Integer
-        Dim intLPs As Integer
         Dim intSchläge2 As Integer
-        Dim intSchläge3 As Integer
-        Dim dblSchläge As Double
-        Dim dblLPs As Double
-        Dim intA As Integer
-        Dim intV As Integer
-        Dim intLP As Integer
-        Dim intNPCa As Integer
-        Dim intNPCv As Integer
-        Dim intNPCLP As Integer
 
         If blnInitializing = True Then Exit Sub
 
@@ -244,7 +231,6 @@ Partial Public Class mainForm
         Dim iSchlag_ As Integer
         Dim dSchlag As Double
         Dim dSchlag_ As Double
-        Dim strResult As String
 
         iSchlag = iA - iV_
         If iSchlag < 1 Then iSchlag = 1
@@ -371,16 +357,13 @@ Partial Public Class mainForm
 
     Private Function CheckStr(ByVal strParam As String) As String
         Dim tmp As String
-        Dim tmp1 As String
         Dim i As String
-        Dim result As String
 
         ' Empty or Nothing input returns Nothing.
         If Not (strParam = "" Or strParam Is Nothing) Then
             For Each i In strParam
-                tmp1 = i
                 ' Umlauts are spelled out as two letters, and any character not listed is dropped.
-                Select Case tmp1
+                Select Case i
                     Case 0 To 9, "a" To "z", "A" To "Z", _
                     "-", " ", "_", "=", _
                     "é", "á", "ó", "í", "ú"
@@ -406,17 +389,14 @@ Partial Public Class mainForm
                         tmp = tmp & "Oe"
                 End Select
             Next
-            result = tmp
-
         End If
 
-        Return result
+        Return tmp
     End Function
 
     Private Function CheckNO(ByVal strParam As String) As String
         Dim tmp As String
         Dim i As String
-        Dim result As String
 
         ' Empty or Nothing input gives "1".
         If strParam = "" Or strParam Is Nothing Then Return "1"
@@ -431,8 +411,7 @@ Partial Public Class mainForm
             End If
         Next
         If tmp = "" Then tmp = "1"
-        result = tmp
-        Return result
+        Return tmp
     End Function
 
 

@@ -97,11 +97,9 @@ Partial Public Class mainForm
 
         Try
             If Dir(strPath2Files) = "" Then Exit Sub
-            Dim i As Integer
             Dim strInLine As String
             Dim strCurField As String
 
-            i = 0
             sr = New StreamReader(strPath2Files)
             Dim currentRow As DataRow
             'Die DataTable soll "mapTable" heißen.
@@ -506,7 +504,7 @@ Partial Public Class mainForm
         TSpan = Date.Now.Subtract(DiffZeit)
         ' Only the minutes part is shown, so whole hours drop out. Tenths come from integer
         ' division. For example, 75,43 s shows as "1 min 15,4 s".
-        lblStatusPuzzle.Text = CStr(TSpan.Minutes) & " min " & CStr(TSpan.Seconds) & "," & CStr(TSpan.Milliseconds \ 100) & " s"
+        lblStatusPuzzle.Text = TSpan.Minutes & " min " & TSpan.Seconds & "," & TSpan.Milliseconds \ 100 & " s"
     End Sub
 
 #End Region

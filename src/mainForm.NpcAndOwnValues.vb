@@ -273,7 +273,7 @@ Partial Public Class mainForm
 
     Private Sub btnS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnS.Click
         Dim strCurrentNPC As String
-        Dim x1, x2 As Integer
+        Dim x1 As Integer
         ' Entry 0 is never written.
         If cboNPC.SelectedIndex = 0 Then Return
         strCurrentNPC = cboNPC.Text
@@ -283,10 +283,9 @@ Partial Public Class mainForm
                       MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, "Veränderte Werte speichern?") <> MsgBoxResult.Yes Then Return
         End If
         For x1 = 0 To UBound(arrNPC) Step 1
-            x2 = x1
-            If arrNPC(x2).strName = strCurrentNPC Then
-                arrNPC(x2).lngLP = txtNPCLP.Text
-                arrNPC(x2).lngOffence = txtNPCOffence.Text
+            If arrNPC(x1).strName = strCurrentNPC Then
+                arrNPC(x1).lngLP = txtNPCLP.Text
+                arrNPC(x1).lngOffence = txtNPCOffence.Text
                 ' arrNPCFilter is indexed by cboNPC's position, not by the arrNPC index used on
                 ' the lines above.
                 arrNPCFilter(cboNPC.SelectedIndex).lngOffence = txtNPCOffence.Text
@@ -426,9 +425,8 @@ Partial Public Class mainForm
     Private Sub cboWelt_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboWelt.SelectedIndexChanged
         ' This is skipped while blnInitializing is set.
         If blnInitializing Then Return
-        Dim i, i_Welt As Integer
-        i = cboWelt.SelectedIndex
-        i_Welt = i
+        Dim i_Welt As Integer
+        i_Welt = cboWelt.SelectedIndex
         ' The stored race is clamped to the list: with 4 items, -1 becomes 0 and 9 becomes 3.
         cboRasse.SelectedIndex = Math.Min(Math.Max(arrMe(i_Welt).Rasse, 0), cboRasse.Items.Count - 1)
         txtLP.Text = arrMe(i_Welt).LP
@@ -457,9 +455,7 @@ Partial Public Class mainForm
     End Sub
     Private Sub chkInnerAka_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkInnerAka.CheckedChanged
         If blnInitializing Then Return
-        Dim i As Integer
-        i = cboWelt.SelectedIndex
-        arrMe(i).Inner = chkInnerAka.Checked
+        arrMe(cboWelt.SelectedIndex).Inner = chkInnerAka.Checked
 
         ' The calculation only reruns once blnReady is set.
         If blnReady Then btnErmitteln.PerformClick()

@@ -261,7 +261,6 @@ Partial Public Class mainForm
                 Else
                     lblPictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
                     lblPictureBox1.Image = PuzzleBitmap
-                    bmpThumb = New Bitmap(128, 128)
                     Dummy = New Image.GetThumbnailImageAbort(AddressOf ThumbnailCallback)
                     ' Scales the picture to exactly 128x128 regardless of its aspect ratio, so
                     ' non-square pictures are distorted. The preview keeps the original picture,
@@ -488,9 +487,7 @@ Partial Public Class mainForm
             ColorDialog1.SolidColorOnly = False
             ColorDialog1.ShowHelp = False
             If ColorDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
-            Dim RGBvar As Integer
-            RGBvar = ColorDialog1.Color.ToArgb
-            If RGBvar = Color.Transparent.ToArgb Then
+            If ColorDialog1.Color.ToArgb = Color.Transparent.ToArgb Then
                 ' A fully transparent text colour is replaced by FromArgb(-1). All bits set gives
                 ' alpha 255 and opaque white.
                 ColorDialog1.Color = Color.FromArgb(-1)
@@ -521,12 +518,10 @@ Partial Public Class mainForm
     End Sub
 
     Private Sub cboBackgroundImage_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBackgroundImage.SelectedIndexChanged
-        Dim dlgImage As New OpenFileDialog()
         ' Hintergrundbild hinzufügen
         If cboBackgroundImage.SelectedIndex = 1 Then
             ' The shared OpenFileDialog1 is reused here. RestoreDirectory is False, so the current
             ' directory may change after the dialog.
-            dlgImage = OpenFileDialog1
             OpenFileDialog1.InitialDirectory = ApplicationPath() & "\Hintergrundbilder"
             OpenFileDialog1.Filter = "Bilddateien (*.BMP;*.JPG;*.GIF;*.PNG)|*.BMP;*.JPG;*.GIF;*.PNG"
             OpenFileDialog1.FilterIndex = 1

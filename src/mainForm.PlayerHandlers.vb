@@ -234,8 +234,8 @@ Partial Public Class mainForm
         ' Example: own attack 20 against defence 5 gives 15, so opponent LP 100 lasts 6.67 hits;
         ' opponent attack 12 against own defence 10 gives 2, so own LP 30 lasts 15 hits, and the
         ' opponent's LP drops to 85.
-        p_schaden = CDbl(ip_lp) / CDbl(iSchaden)
-        s_schaden = CDbl(iSpLp) / CDbl(ip_a)
+        p_schaden = ip_lp / iSchaden
+        s_schaden = iSpLp / ip_a
 
         ' A one-hit loss or win is only reported; in every other case one own hit is subtracted
         ' from the opponent's LP.
@@ -329,11 +329,9 @@ Partial Public Class mainForm
                 iSpie = cboWelt.SelectedIndex
 
                 Dim i As Integer
-                Dim iWelt As Integer
                 For i = 0 To UBound(arrSpieler(iSpie))
-                    iWelt = iSpie
                     ' Wenn den Spieler schon in der Liste vorhanden ist:
-                    If sSpName = arrSpieler(iWelt)(i).Name Then
+                    If sSpName = arrSpieler(iSpie)(i).Name Then
                         ' SpielerNamen in der ComboBox einfügen:
                         cboSpieler.Text = sSpName
                         ' "Werte übernehmen"-Button anklicken:
@@ -467,16 +465,12 @@ Partial Public Class mainForm
                     ' Everything from the first "Weiter" on is left out of the saved report.
                     curClipString = curClipString.Substring(0, InStr(curClipString, "Weiter") - 1)
                 End If
-                savingKampfbericht(sPfad & cboWelt.Text & sSpeicherung & sGegName & "_(" & CStr(iKP) & " XP)_" & sErgebnis & ".txt", curClipString)
+                savingKampfbericht(sPfad & cboWelt.Text & sSpeicherung & sGegName & "_(" & iKP & " XP)_" & sErgebnis & ".txt", curClipString)
             End If
 
-            Dim h As Integer
-            Dim iWelt As Integer
             For i = 0 To UBound(arrSpieler(iSpie))
-                h = i
-                iWelt = iSpie
                 ' Wenn den Spieler schon in der Liste vorhanden ist:
-                If sGegName = arrSpieler(iWelt)(h).Name Then
+                If sGegName = arrSpieler(iSpie)(i).Name Then
                     ' SpielerNamen in der ComboBox einfügen:
                     cboSpieler.Text = sGegName
                     ' "Werte übernehmen"-Button anklicken:
@@ -488,7 +482,7 @@ Partial Public Class mainForm
                     txtSpXP.Text = iKP
                     ' The LP field ends up as the larger of the stored LP and the report's life
                     ' points before the attack.
-                    If arrSpieler(iWelt)(h).LP < iLPneu Then
+                    If arrSpieler(iSpie)(i).LP < iLPneu Then
                         txtSpLP.Text = iLPneu
                     End If
                     ' Zeige Rassenindex an:

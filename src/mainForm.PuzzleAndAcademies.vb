@@ -23,9 +23,6 @@ Partial Public Class mainForm
         Static intPuzzleCount As Integer
         Dim X As Integer
         Dim Y As Integer
-        Dim s0 As System.Drawing.Point
-        Dim s1 As System.Drawing.Point
-        Dim NachbarField As Integer
         Dim NachbarOffset() As Integer
         Dim Rnd_NachbarOffset As Integer
         Dim TempNachbarPos As Integer
@@ -379,13 +376,9 @@ Partial Public Class mainForm
         ' With intChart = 0 the results go to the labels and the return value is 0. intParam is a
         ' Double, so steps such as 0.25 are possible.
         Dim strAkaLimit As String
-        Dim intR As Integer
-        Dim intStärkeRasse As Integer
         Dim intStärkeItems As Integer
         Dim intStärkeSet As Integer
         Dim intVW As Integer
-
-        Dim intBeschriftung As Integer
 
         Dim intMinVerteidigung As Integer
         Dim intLP_Rasse As Integer
@@ -395,13 +388,10 @@ Partial Public Class mainForm
         Dim intBestStärke As Integer
         Dim intBestLP As Integer
         Dim lngXP As Long
-        Dim intGLinLpStärke As Integer
 
         Dim intAW As Integer
         Dim intLPE As Integer
-        Dim intLPE_anteil As Integer
         Dim intBestLPE_anteil As Integer
-        Dim intGLinAw As Integer
         Dim intSp_VW As Long
         Dim intSp_LP As Long
         Dim intSpStärke As Long
@@ -414,7 +404,6 @@ Partial Public Class mainForm
 
         Dim intAkaVar As Integer
         Dim lngAkaVar As Long
-        Dim tempAka As Integer
 
         ' CInt throws when cboLPE holds empty or non-numeric text.
         intLPE = CInt(cboLPE.Text)
@@ -443,7 +432,7 @@ Partial Public Class mainForm
             ' 130 XP per Stärke, 100 per LP and 40 per Int academy. For 10, 5 and 3 with the inner
             ' bonus: 1300+500+120+110 = 2030.
             strAkaLimit = "Errechnetes Akademie-Limit: " _
-            & CStr((intStärkeSet * 130) + (intLP_Rasse * intAkaXP) + (intStärkeItems * 40) + offInt_Limit)
+            & (intStärkeSet * 130) + (intLP_Rasse * intAkaXP) + (intStärkeItems * 40) + offInt_Limit
             If (intStärkeSet * 130) + (intLP_Rasse * intAkaXP) + (intStärkeItems * 40) + offInt_Limit > arrMe(intAkaWelt).XP Then
                 strAkaLimit = strAkaLimit & "  (Aka-Limit übersteigt XP)"
             End If

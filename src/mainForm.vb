@@ -246,7 +246,6 @@ Partial Public Class mainForm
     ''' </summary>
     Dim PuzzleBitmap As Bitmap
 
-    Dim ll() As LinkLabel
     Dim strPathBackgroundImage As String
 
     ''' <summary>
